@@ -5,6 +5,7 @@ cd "$(dirname "$0")"
 bash stubs/db/setup.sh sk0209
 bash stubs/db/setup.sh sk0209_test --reset
 dotnet build tests/SK0209.Tests.vbproj -nologo -v q
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 cd tests/bin/Debug/net48
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" SK0209.Tests.dll -parallel none "$@"
+# the runner sits beside the tests, so that Application.StartupPath is the program's folder
+cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* .
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe SK0209.Tests.dll -parallel none "$@"
