@@ -89,6 +89,26 @@ Public Class ControlsTests
         End Using
     End Sub
 
+    ' frmSK0209's F12 calls CntFP.Focus() so that the field being typed in is left (and checked)
+    ' before the slip is saved.
+    <Fact>
+    Public Sub FocusOnTheBarLeavesTheFieldThroughItsExitCheck()
+        Dim fp As New cntFkeyPanel.cntFkeyPanel With {.Dock = DockStyle.Bottom, .Height = 100}
+        Using frm As New Form
+            Dim txt = NewBox(frm, 10)
+            frm.Controls.Add(fp)
+            frm.Show()
+            txt.Focus()
+            txt.Text = "0"
+            fp.Focus()
+            Assert.True(txt.NnsErrValue)
+            Assert.Same(txt, frm.ActiveControl)
+            txt.Text = "1"
+            fp.Focus()
+            Assert.Same(fp, frm.ActiveControl)
+        End Using
+    End Sub
+
     ' Enter on a box with a value out of range: the form's KeyDown sees the Enter, the box shows
     ' NnsMsg, sets NnsErrValue and keeps the focus; with a good value Enter moves on.
     <Fact>

@@ -81,6 +81,16 @@ Namespace Global.cntFkeyPanel
             mbtnKey((intKey - 1) Mod 12 + 1).Focus()
         End Sub
 
+        ' 欄そのものへの Focus() で入力中の項目を抜ける (抜けチェックが走る)。
+        ' Mono は UserControl 自身へのフォーカスで画面の ActiveControl を替えないため、ここで替える。
+        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+            MyBase.OnGotFocus(e)
+            Dim frm As Form = FindForm()
+            If frm Is Nothing OrElse frm.ActiveControl Is Me OrElse Contains(frm.ActiveControl) Then Exit Sub
+            frm.ActiveControl = Me
+            If frm.ActiveControl IsNot Me AndAlso frm.ActiveControl IsNot Nothing Then frm.ActiveControl.Focus()
+        End Sub
+
         Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
             MyBase.OnLayout(e)
             If mbtnKey(12) Is Nothing Then Exit Sub
