@@ -28,6 +28,7 @@ Namespace GrapeCity.Win.ElTabelle
         Private mobjEditCell As Cell            ' the cell shown in an editor
         Private mintTop As Integer
         Private mblnInEvent As Boolean
+        Private mobjClickCell As Cell           ' the cell pressed, clicked on release
         Private ReadOnly mtxtEdit As New EditTextBox
         Private ReadOnly mcboEdit As New EditComboBox
         Private ReadOnly mvsb As New VScrollBar
@@ -498,7 +499,7 @@ Namespace GrapeCity.Win.ElTabelle
             If EditType <> EditType.ReadOnly Then RaiseEvent CellNotify(Me, New MCellNotifyEventArgs(CellNotifyEvents.ButtonClick))
         End Sub
 
-        ''' <summary>A click makes the cell active (LeaveCell / EnterEdit as for a move), then raises Click.</summary>
+        ''' <summary>A press makes the cell active (LeaveCell / EnterEdit as for a move); CellNotify for check cells and row headers.</summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             If e.Button <> MouseButtons.Left OrElse e.Y < fncRowH() Then Exit Sub
@@ -526,8 +527,16 @@ Namespace GrapeCity.Win.ElTabelle
                 RaiseEvent CellNotify(Me, New MCellNotifyEventArgs(CellNotifyEvents.RowHeaderClick))
             Else
                 If objTarget.Kind = CellKind.Check Then subCheckClick()
-                OnClick(EventArgs.Empty)
+                mobjClickCell = objTarget
             End If
+        End Sub
+
+        ''' <summary>Click comes on the button's release, on the cell made active by the press.</summary>
+        Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
+            Dim objCell As Cell = mobjClickCell
+            mobjClickCell = Nothing
+            If objCell IsNot Nothing AndAlso objCell Is mobjCell Then OnClick(EventArgs.Empty)
         End Sub
 
         Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
