@@ -5,6 +5,7 @@ cd "$(dirname "$0")"
 bash stubs/db/setup.sh sk0209
 bash stubs/db/setup.sh sk0209_test --reset
 dotnet build tests/SK0209.Tests.vbproj -nologo -v q
+export FONTCONFIG_FILE="$PWD/src/fonts.conf"
 cd tests/bin/Debug/net48
 # the runner sits beside the tests, so that Application.StartupPath is the program's folder
 cp -n ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* .

@@ -40,10 +40,13 @@ Namespace Global.cntHaedPanel
             mlblName(0).Location = New Point(10, 6)
             mlblName(2).Location = New Point(Width - mlblName(2).Width - 10, 6)
             mlblName(1).Location = New Point(mlblName(2).Left - mlblName(1).Width - 10, 6)
-            Dim intX As Integer = 10
-            Dim intY As Integer = Height - mlblName(3).Height - 8
+            ' 2行目は右寄せ (左下は画面の処理区分ラベルが使う)
+            Dim intX As Integer = Width - 10
+            For intI As Integer = 9 To 3 Step -1
+                intX -= mlblName(intI).Width + If(intI Mod 2 = 0 AndAlso intI < 8, 20, 2)
+            Next
             For intI As Integer = 3 To 9
-                mlblName(intI).Location = New Point(intX, intY)
+                mlblName(intI).Location = New Point(intX, 70)
                 intX += mlblName(intI).Width + If(intI Mod 2 = 0 AndAlso intI < 8, 20, 2)
             Next
         End Sub
