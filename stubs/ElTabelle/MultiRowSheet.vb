@@ -174,6 +174,7 @@ Namespace GrapeCity.Win.ElTabelle
 #Region "active cell"
         Public ReadOnly Property ActiveCell As Cell
             Get
+                subCommit()     ' while a cell is edited, it holds what is typed so far
                 Return mobjCell
             End Get
         End Property
