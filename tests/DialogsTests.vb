@@ -240,9 +240,9 @@ Public Class DialogsTests
     <Fact>
     Public Sub CalendarPutsThePickedDateAndCancelLeavesTheBox()
         Dim txt As New TextBox With {.Text = "2024/05/10"}
-        Assert.True(Drive(Sub() subShowCalendar(txt), Sub(f) Press(Find(Of MonthCalendar)(f, "calDate"), Keys.Right, Keys.Enter)))
+        Assert.True(Drive(Sub() subShowCalendar(txt), Sub(f) Find(Of Button)(f, "day11").PerformClick()))
         Assert.Equal("2024/05/11", txt.Text)
-        Assert.True(Drive(Sub() subShowCalendar(txt), Sub(f) Press(Find(Of MonthCalendar)(f, "calDate"), Keys.Right, Keys.Escape)))
+        Assert.True(Drive(Sub() subShowCalendar(txt), Sub(f) Find(Of Button)(f, "btn取消").PerformClick()))
         Assert.Equal("2024/05/11", txt.Text)
     End Sub
 
