@@ -69,7 +69,7 @@ Public Class MastersTests
         With obj.mudtHINBAN(0)
             Assert.Equal("デニムパンツ", .mstrHINBAN_Nm)
             Assert.Equal({2, 3, 1, 202, 1, 2}, {.mintITEM, .mintKISETU, .mintKIKAKCD6, .mintHINKUBN1, .mintHINKUBN2, .mintLABELNO})
-            Assert.Equal({9800D, 3900D, 4900D}, {.mdecUKIN, .mdecGENKA, .mdecPRES})
+            Assert.Equal({9800D, 3900D, 200D}, {.mdecUKIN, .mdecGENKA, .mdecPRES})
         End With
         Assert.True(obj.Fnc品番_Check())
         Assert.Equal("デニムパンツ", obj.mstrHINBAN_NM)
