@@ -331,7 +331,7 @@ Public Class JobsTests
         Assert.Equal("NDATE1", mfrm.mrsMEISAI.ActiveCellKey)
         OnMsg()
         Enter(mfrm, Today.AddDays(-1).ToString("yyyyMMdd"))            ' before the order date: refused
-        Enter(mfrm, Today.AddDays(5).ToString("yyyyMMdd"), Today.AddDays(10).ToString("yyyyMMdd"), "", "", "", "", "", "10")
+        Enter(mfrm, Today.AddDays(5).ToString("yyyyMMdd"), Today.AddDays(10).ToString("yyyyMMdd"), "", "50", "", "", "", "10")   ' 下代率 50%
         Assert.Equal("MEISAI", mfrm.mrsMEISAI.ActiveCellKey)
         OnDialog("frm発注明細", Sub(f)
                                   Type(f, "2") : Key(f, Keys.Tab) : Type(f, "1") : Key(f, Keys.Tab) : Enter(f, "6")
@@ -343,7 +343,7 @@ Public Class JobsTests
         OnMsg()
         OnMsg()
         Enter(mfrm, "Ａ１", "A1001", "A1002")                          ' full-width, the same item again: refused
-        Assert.Equal({"10", "10", "53,500", "59,000"}, {Mrs(0, "KOSU").Text, mfrm.lblTkosu.Text, mfrm.lblTDkei.Text, mfrm.lblTUkei.Text})
+        Assert.Equal({"2950", "2950", "0", "10", "29,500", "59,000"}, {Mrs(0, "DKIN").Text, Mrs(0, "GENKA").Text, Mrs(0, "PRES").Text, mfrm.lblTkosu.Text, mfrm.lblTDkei.Text, mfrm.lblTUkei.Text})
         OnMsg()
         Key(mfrm, Keys.F12)
         AssertSteps()
@@ -351,9 +351,23 @@ Public Class JobsTests
         Assert.Contains("伝票番号 :   " & strDenp & " を新規登録しました。", mfrm.CntFP.mcntFPstrMsg)
         Assert.Equal((CInt(strDenp) + 1).ToString(), mfrm.txtDenp.Text)
         Assert.Equal(0, mfrm.mrsMEISAI.MaxMRows)
-        Dim strD = $"{Today.AddDays(10):yyyyMMdd}|{Today.AddDays(5):yyyyMMdd}"
+        Dim strD = $"{Today.AddDays(10):yyyyMMdd}|{Today.AddDays(5):yyyyMMdd}|2950|3245|2950|0"
         Assert.Equal({"A1001|1|2|1|6|7|" & strD, "A1001|1|3|2|4|5|" & strD}, Rows("SELECT H.HINBAN, H.MGYO, H.SIZENO, H.COLONO, H.KOSU::INT, T.KOSU::INT," &
-                     $" H.NDATE, H.NDATE1 FROM HACYU H JOIN TAGTR T ON T.DENP = H.DENP AND T.GYO = H.GYO WHERE H.DENP = {strDenp} ORDER BY H.GYO"))
+                     $" H.NDATE, H.NDATE1, H.DKIN::INT, H.DKINS::INT, H.GENKA, H.PRES FROM HACYU H JOIN TAGTR T ON T.DENP = H.DENP AND T.GYO = H.GYO" &
+                     $" WHERE H.DENP = {strDenp} ORDER BY H.GYO"))
+    End Sub
+
+    ' A brand that takes prices with tax (内税): 上代 and 下代率 typed with tax, the prices without tax follow.
+    <Fact>
+    Public Sub Job3_PricesOfAnInTaxBrandTypedWithTax()
+        StartMain()
+        Enter(mfrm, "1", "20", "", "", "", "B2001")
+        Key(mfrm, Keys.Tab)
+        Enter(mfrm, "", "")
+        Assert.Equal({"UKIN", "10780"}, {mfrm.mrsMEISAI.ActiveCellKey, Mrs(0, "UKIN").Text})   ' 9800 with 10%
+        Enter(mfrm, "11000", "50")
+        Assert.Equal({"11000", "5500", "5500"}, {Mrs(0, "UKIN").Text, Mrs(0, "DKIN").Text, Mrs(0, "GENKA").Text})
+        Assert.Equal({10000D, 5000D}, {gudtMeisai(1).decUKIN, gudtMeisai(1).decDKIN})
     End Sub
 
     <Fact>
