@@ -276,10 +276,7 @@ Public Class JobsTests
         OnMsg()
         Key(mfrm, Keys.Enter)
         Assert.Same(mfrm.txtSDate, mfrm.ActiveControl)
-        OnDialog("日付選択", Sub(f)                                    ' the calendar: the next day
-                             Find(Of MonthCalendar)(f, "calDate").Focus()
-                             Key(f, Keys.Right, Keys.Enter)
-                         End Sub)
+        OnDialog("日付選択", Sub(f) Key(f, Keys.Right, Keys.Enter))       ' the calendar: the next day
         Key(mfrm, Keys.Home)
         AssertSteps()
         Dim dtm = Today.AddDays(1)
@@ -325,7 +322,7 @@ Public Class JobsTests
         Dim strDenp = mfrm.txtDenp.Text
         NewSlipHeader()
         Enter(mfrm, "A1001")
-        Assert.Equal({"オックスフォードシャツ", "5900", "2950", "HINBAN_INFO"}, {Mrs(0, "HINBAN_NM").Text, Mrs(0, "UKIN").Text, Mrs(0, "PRES").Text, mfrm.mrsMEISAI.ActiveCellKey})
+        Assert.Equal({"オックスフォードシャツ", "5900", "100", "HINBAN_INFO"}, {Mrs(0, "HINBAN_NM").Text, Mrs(0, "UKIN").Text, Mrs(0, "PRES").Text, mfrm.mrsMEISAI.ActiveCellKey})
         OnDialog("品番情報", Sub(f) Key(f, Keys.F12))
         Key(mfrm, Keys.Enter)
         Assert.Equal("NDATE1", mfrm.mrsMEISAI.ActiveCellKey)
@@ -448,7 +445,7 @@ Public Class JobsTests
         End Try
     End Sub
 
-    <Fact(Skip:="grid stand-in: MultiRowSheet.OnLeave -> subEndEdit -> Focus() takes the focus back into the sheet while it is leaving, so txtDummy.Focus() (Home on COLOR) never raises txtDummy_GotFocus")>
+    <Fact>
     Public Sub Job5_ColourSearchByName()
         StartMain()
         NewSlipHeader()

@@ -393,11 +393,11 @@ Namespace GrapeCity.Win.ElTabelle
             mblnInEvent = False
         End Sub
 
-        Private Sub subEndEdit(ByVal blnCommit As Boolean)
+        Private Sub subEndEdit(ByVal blnCommit As Boolean, Optional ByVal blnKeepFocus As Boolean = True)
             If mobjEditCell Is Nothing Then Exit Sub
             If blnCommit Then subCommit()
             mobjEditCell = Nothing
-            If mtxtEdit.Focused OrElse mcboEdit.ContainsFocus Then Focus()
+            If blnKeepFocus AndAlso (mtxtEdit.Focused OrElse mcboEdit.ContainsFocus) Then Focus()
             mtxtEdit.Visible = False
             mcboEdit.Visible = False
         End Sub
@@ -408,7 +408,7 @@ Namespace GrapeCity.Win.ElTabelle
         End Sub
 
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)
-            subEndEdit(True)
+            subEndEdit(True, False)     ' the focus is going elsewhere
             MyBase.OnLeave(e)
         End Sub
 
