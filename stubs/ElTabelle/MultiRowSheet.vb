@@ -146,6 +146,7 @@ Namespace GrapeCity.Win.ElTabelle
 
         Default Public ReadOnly Property Item(ByVal intMRow As Integer, ByVal strKey As String) As Cell
             Get
+                subCommit()     ' a cell being edited holds what is typed so far
                 For Each objCell As Cell In mlstRows(intMRow).Cells
                     If objCell.Def.Key = strKey Then Return objCell
                 Next
@@ -155,6 +156,7 @@ Namespace GrapeCity.Win.ElTabelle
 
         Default Public ReadOnly Property Item(ByVal intMRow As Integer, ByVal intColumn As Integer, ByVal intRow As Integer) As Cell
             Get
+                subCommit()
                 Return fncCellAt(intMRow, intColumn, intRow)
             End Get
         End Property
@@ -174,7 +176,7 @@ Namespace GrapeCity.Win.ElTabelle
 #Region "active cell"
         Public ReadOnly Property ActiveCell As Cell
             Get
-                subCommit()     ' while a cell is edited, it holds what is typed so far
+                subCommit()
                 Return mobjCell
             End Get
         End Property
