@@ -9,23 +9,13 @@ Namespace System.Data.OracleClient
     Public Enum OracleType
         [Char]
         VarChar
-        NVarChar
         Number
-        Int16
-        Int32
-        [Double]
-        DateTime
     End Enum
 
     Public Class OracleConnection
         Implements IDisposable
         Friend ReadOnly Npg As New NpgsqlConnection()
 
-        Public Sub New()
-        End Sub
-        Public Sub New(connectionString As String)
-            Me.ConnectionString = connectionString
-        End Sub
         Public Property ConnectionString As String
             Get
                 Return Npg.ConnectionString
@@ -47,9 +37,6 @@ Namespace System.Data.OracleClient
         End Sub
         Public Function BeginTransaction() As OracleTransaction
             Return New OracleTransaction(Npg.BeginTransaction())
-        End Function
-        Public Function CreateCommand() As OracleCommand
-            Return New OracleCommand("", Me)
         End Function
         Public Sub Dispose() Implements IDisposable.Dispose
             Npg.Dispose()
@@ -96,29 +83,14 @@ Namespace System.Data.OracleClient
         Public Function Add(name As String, type As OracleType) As OracleParameter
             Return New OracleParameter(mNpg.Add(name.TrimStart(":"c), ToNpgsql(type)))
         End Function
-        Public Function Add(name As String, type As OracleType, size As Integer) As OracleParameter
-            Return Add(name, type)
-        End Function
-        Public Function AddWithValue(name As String, value As Object) As OracleParameter
-            Return New OracleParameter(mNpg.AddWithValue(name.TrimStart(":"c), If(value, DBNull.Value)))
-        End Function
         Public Sub Clear()
             mNpg.Clear()
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mNpg.Count
-            End Get
-        End Property
 
         Private Shared Function ToNpgsql(type As OracleType) As NpgsqlDbType
             Select Case type
                 Case OracleType.Char : Return NpgsqlDbType.Char
-                Case OracleType.VarChar, OracleType.NVarChar : Return NpgsqlDbType.Varchar
-                Case OracleType.Int16 : Return NpgsqlDbType.Smallint
-                Case OracleType.Int32 : Return NpgsqlDbType.Integer
-                Case OracleType.Double : Return NpgsqlDbType.Double
-                Case OracleType.DateTime : Return NpgsqlDbType.Timestamp
+                Case OracleType.VarChar : Return NpgsqlDbType.Varchar
                 Case Else : Return NpgsqlDbType.Numeric
             End Select
         End Function
@@ -196,22 +168,11 @@ Namespace System.Data.OracleClient
                 Return mNpg(i)
             End Get
         End Property
-        Public ReadOnly Property HasRows As Boolean
-            Get
-                Return mNpg.HasRows
-            End Get
-        End Property
         Public ReadOnly Property FieldCount As Integer
             Get
                 Return mNpg.FieldCount
             End Get
         End Property
-        Public Function IsDBNull(i As Integer) As Boolean
-            Return mNpg.IsDBNull(i)
-        End Function
-        Public Function GetOrdinal(name As String) As Integer
-            Return mNpg.GetOrdinal(name)
-        End Function
         Public Sub Close()
             mNpg.Close()
         End Sub
