@@ -101,7 +101,7 @@ Namespace Global.clsCommDB
 
         'DBの日付・時刻
         Public Function pfcGetSysdate() As Boolean
-            Dim SQL As String = "SELECT TO_CHAR(CURRENT_TIMESTAMP, 'YYYYMMDD') AS D, TO_CHAR(CURRENT_TIMESTAMP, 'HH24MISS') AS T"
+            Dim SQL As String = "SELECT TO_CHAR(CURRENT_TIMESTAMP, 'YYYYMMDD') AS D, TO_CHAR(CURRENT_TIMESTAMP, 'HH24MISS') AS T FROM DUAL"
             Try
                 mcmdMate.CommandText = SQL
                 mcmdMate.Connection = mcnnMate
@@ -121,7 +121,7 @@ Namespace Global.clsCommDB
 
         '発注伝票番号の採番
         Public Function pfcGetHacyuSEQ_999() As Boolean
-            Dim SQL As String = "SELECT NEXTVAL('HACYU_SEQ')"
+            Dim SQL As String = "SELECT HACYU_SEQ.NEXTVAL FROM DUAL"
             Try
                 mcmdMate.CommandText = SQL
                 mcmdMate.Connection = mcnnMate

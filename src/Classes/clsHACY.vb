@@ -297,7 +297,7 @@ Namespace Global.clsHACY
                             SQL = "INSERT INTO HINBAN (KAISYA, MAKER, HINBAN, NM, ITEM, KISETU, KIKAKCD1, KIKAKCD2, KIKAKCD3, KIKAKCD4," &
                                   " KIKAKCD5, KIKAKCD6, HINKUBN1, HINKUBN2, LABELNO, ITAK, UKIN, GENKA, PRES)" &
                                   " SELECT :KAISYA, :MAKER, :HINBAN, :NAME, :BUMON, :KISETU, :KIKAKCD1, :KIKAKCD2, :KIKAKCD3, :KIKAKCD4," &
-                                  " :KIKAKCD5, :KIKAKCD6, :HINKUBN1, :HINKUBN2, :LABELNO, :ITAK, :UKIN, :GENKA, :PRES" &
+                                  " :KIKAKCD5, :KIKAKCD6, :HINKUBN1, :HINKUBN2, :LABELNO, :ITAK, :UKIN, :GENKA, :PRES FROM DUAL" &
                                   " WHERE NOT EXISTS (SELECT 1 FROM HINBAN WHERE KAISYA = :KAISYA AND MAKER = :MAKER AND HINBAN = :HINBAN)"
                             cmd = fncCmd(SQL, trn, mintKaisya)
                             subAddLine(cmd, mudtM(i))
@@ -367,7 +367,7 @@ Namespace Global.clsHACY
 
         'DB の日付 (yyyymmdd)
         Private Function fncGetDBDate(ByVal trn As OracleTransaction) As Integer
-            Dim cmd As New OracleCommand("SELECT TO_CHAR(CURRENT_DATE, 'YYYYMMDD')", mcnnMate)
+            Dim cmd As New OracleCommand("SELECT TO_CHAR(CURRENT_DATE, 'YYYYMMDD') FROM DUAL", mcnnMate)
             cmd.Transaction = trn
             Return CInt(cmd.ExecuteScalar)
         End Function

@@ -143,7 +143,7 @@ Module mod共通処理
 
     'インストアJAN: "2" + JAN_SEQ の11桁 + チェックデジット (13桁)。失敗時は 0
     Public Function fncGetNewJAN() As Long
-        Dim SQL As String = "SELECT NEXTVAL('JAN_SEQ')"
+        Dim SQL As String = "SELECT JAN_SEQ.NEXTVAL FROM DUAL"
         Try
             Dim str12 As String
             Using cmd As New OracleCommand(SQL, gobjCommDB.mcnnMate)

@@ -1,5 +1,6 @@
 ' Stand-in for System.Data.OracleClient: the program's Oracle client, handing every call on to
-' Npgsql, so that PostgreSQL serves as the Oracle database. SQL and :NAME parameters pass through.
+' Npgsql, so that PostgreSQL serves as the Oracle database. SQL and :NAME parameters pass through,
+' but for a sequence's NAME.NEXTVAL, handed on as PostgreSQL's NEXTVAL('NAME').
 Imports System.Data
 Imports Npgsql
 Imports NpgsqlTypes
@@ -114,7 +115,7 @@ Namespace System.Data.OracleClient
                 Return Npg.CommandText
             End Get
             Set(value As String)
-                Npg.CommandText = value
+                Npg.CommandText = Global.System.Text.RegularExpressions.Regex.Replace(value, "\b(\w+)\.NEXTVAL\b", "NEXTVAL('$1')")
             End Set
         End Property
         Public Property Connection As OracleConnection

@@ -20,3 +20,6 @@ if [ "$(psql_pg "-c \"select 1 from pg_database where datname='$db'\"")" != 1 ];
   psql -v ON_ERROR_STOP=1 -q -h 127.0.0.1 -U sk0209 -d "$db" -f "$here/../../src/DB/schema.sql"
   psql -v ON_ERROR_STOP=1 -q -h 127.0.0.1 -U sk0209 -d "$db" -f "$here/sample.sql"
 fi
+# Oracle's one-row DUAL, which the program's SELECTs of values alone read from
+PGPASSWORD=sk0209 PGOPTIONS="-c client_min_messages=warning" psql -v ON_ERROR_STOP=1 -q -h 127.0.0.1 -U sk0209 -d "$db" \
+  -c "CREATE TABLE IF NOT EXISTS DUAL AS SELECT 'X'::VARCHAR(1) AS DUMMY"
