@@ -202,7 +202,6 @@ Public Class frm品番情報
         ' combo shows the table rows in their original order.
         txt季節.Text = gdtb季節.Rows(cbo季節.SelectedIndex).Item("CD").ToString
         lbl季節_NM.Text = gdtb季節.Rows(cbo季節.SelectedIndex).Item("NM").ToString
-        cbo季節.Width -= lbl季節_NM.Width
         txt買取委託.Focus()
     End Sub
 
@@ -217,7 +216,6 @@ Public Class frm品番情報
         ' The stored code is the list position: 0 for 買取, 1 for 委託.
         txt買取委託.Text = CStr(cbo買取委託.SelectedIndex)
         lbl買取委託_NM.Text = cbo買取委託.Text.Trim
-        cbo買取委託.Width -= lbl買取委託_NM.Width
 
         txt詳細1.Focus()
     End Sub
@@ -237,7 +235,6 @@ Public Class frm品番情報
     Private Sub cbo詳細_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo詳細1.SelectionChangeCommitted, cbo詳細2.SelectionChangeCommitted, cbo詳細3.SelectionChangeCommitted, cbo詳細4.SelectionChangeCommitted, cbo詳細5.SelectionChangeCommitted, cbo詳細6.SelectionChangeCommitted
         Dim intIndX As Integer
         intIndX = CInt(CType(sender, Control).Tag)
-        mcbo詳細(intIndX).Width -= mlbl詳細_NM(intIndX).Width
         mlbl詳細_NM(intIndX).Text = gdtbKIKAK(intIndX).Rows(mcbo詳細(intIndX).SelectedIndex).Item("NM").ToString
 
         ' After a pick, the code goes into the matching text box and focus moves to the next
@@ -275,7 +272,6 @@ Public Class frm品番情報
     Private Sub cbo品番区分_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo品番区分.SelectionChangeCommitted
         txt品番区分.Text = gdtb品番区分名.Rows(cbo品番区分.SelectedIndex).Item("CD").ToString
         lbl品番区分_NM.Text = gdtb品番区分名.Rows(cbo品番区分.SelectedIndex).Item("NM").ToString
-        cbo品番区分.Width -= lbl品番区分_NM.Width
 
         txtタグ種別.Focus()
 
@@ -291,7 +287,6 @@ Public Class frm品番情報
     Private Sub cboタグ種別_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboタグ種別.SelectionChangeCommitted
         txtタグ種別.Text = gdtbLABEL.Rows(cboタグ種別.SelectedIndex).Item("CD").ToString
         lblタグ種別_NM.Text = gdtbLABEL.Rows(cboタグ種別.SelectedIndex).Item("NM").ToString
-        cboタグ種別.Width -= lblタグ種別_NM.Width
 
         btn設定.Focus()
 

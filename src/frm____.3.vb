@@ -131,9 +131,17 @@ Public Class frm発注明細
             Case Windows.Forms.Keys.F3
 
                 ' F3 does the same as the 中止 button: edits are thrown away and the lines are
-                ' reloaded from glstMrsSub.
+                ' reloaded from glstMrsSub, the "*" row getting its stores as in Shown.
                 Call mrsSubMEISAI.Clear()              'クリア
                 Call subDisp_MrsSubGrid(glstMrsSub(gintIndex))
+                If mrsSubMEISAI.MaxMRows = 1 AndAlso genmMode = 処理Mode.新規 Then    'レコードが存在しない場合
+                    Call subSet_ToRow対象店舗(0, glst対象店舗)      '全店舗リストをセット
+                ElseIf mrsSubMEISAI.MaxMRows > 1 Then
+                    subSet_DefaultTenpo(mrsSubMEISAI.MaxMRows - 2)  '選択されている店舗をセット
+                End If
+                If mrsSubMEISAI(mrsSubMEISAI.MaxMRows - 1, "TenpoCD").Text = "" Then
+                    mrsSubMEISAI(mrsSubMEISAI.MaxMRows - 1, "TENPO").Enabled = False
+                End If
                 Call subDisp_発注残数()
                 Call mrsSubMEISAI.Focus()
             Case Windows.Forms.Keys.F10                 '全店舗表示
@@ -170,6 +178,14 @@ Public Class frm発注明細
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Call mrsSubMEISAI.Clear()              'クリア
         Call subDisp_MrsSubGrid(glstMrsSub(gintIndex))
+        If mrsSubMEISAI.MaxMRows = 1 AndAlso genmMode = 処理Mode.新規 Then    'レコードが存在しない場合
+            Call subSet_ToRow対象店舗(0, glst対象店舗)      '全店舗リストをセット
+        ElseIf mrsSubMEISAI.MaxMRows > 1 Then
+            subSet_DefaultTenpo(mrsSubMEISAI.MaxMRows - 2)  '選択されている店舗をセット
+        End If
+        If mrsSubMEISAI(mrsSubMEISAI.MaxMRows - 1, "TenpoCD").Text = "" Then
+            mrsSubMEISAI(mrsSubMEISAI.MaxMRows - 1, "TENPO").Enabled = False
+        End If
         Call subDisp_発注残数()
         Call mrsSubMEISAI.Focus()
 

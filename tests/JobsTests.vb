@@ -374,8 +374,18 @@ Public Class JobsTests
         Enter(mfrm, "Z9001", "1", "新型シャツ")                         ' not in the master: item type 1 and a name typed
         Assert.Equal("HINBAN_INFO", mfrm.mrsMEISAI.ActiveCellKey)
         Assert.Equal(Color.Red, CType(Mrs(0, "HINBAN_INFO").Editor, Editors.ButtonEditor).ForeColor)
+        Dim lstWidth As New List(Of Integer)
         OnDialog("品番情報", Sub(f)
                              Assert.Equal({"Z9001", "新型シャツ"}, {Find(Of Label)(f, "lbl品番").Text, Find(Of Label)(f, "lbl品番名称").Text})
+                             For Each strCbo In {"cbo季節", "cbo買取委託", "cbo詳細1", "cbo品番区分", "cboタグ種別"}   ' a pick from each list: as wide as before
+                                 Dim cbo = Find(Of ComboBox)(f, strCbo)
+                                 lstWidth.Add(cbo.Width)
+                                 cbo.SelectedIndex = 0
+                                 For Each strOn In {"OnDropDown", "OnSelectionChangeCommitted", "OnDropDownClosed"}
+                                     GetType(ComboBox).GetMethod(strOn, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cbo, {EventArgs.Empty})
+                                 Next
+                                 lstWidth.Add(cbo.Width)
+                             Next
                              Find(Of TextBox)(f, "txt季節").Text = "9"                ' no such season
                              Key(f, Keys.F12)
                          End Sub)
@@ -389,6 +399,7 @@ Public Class JobsTests
         Key(mfrm, Keys.Enter)
         AssertSteps()
         Assert.Equal({"正しくない設定値の項目があります"}, mlstMsg)
+        Assert.Equal(lstWidth.Where(Function(w, i) i Mod 2 = 0), lstWidth.Where(Function(w, i) i Mod 2 = 1))
         With gudtMeisai(1)
             Assert.Equal({2, 1, 2, 1, 2, 1, 2, 1, 201, 2, 3}, {.intKISETU, .intITAK, .intKIKAKCD1, .intKIKAKCD2, .intKIKAKCD3, .intKIKAKCD4, .intKIKAKCD5, .intKIKAKCD6, .intHINKUBN1, .intHINKUBN2, .intLABELNO})
         End With
@@ -480,6 +491,11 @@ Public Class JobsTests
         OnDialog("frm発注明細", Sub(f)
                                   Dim sheet = Find(Of MultiRowSheet)(f, "mrsSubMEISAI")
                                   lstTenpo.Add(sheet(0, "TenpoCD").Text)
+                                  Type(f, "2") : Key(f, Keys.Tab) : Type(f, "1") : Key(f, Keys.Tab) : Enter(f, "3")
+                                  Key(f, Keys.F3)                                         ' 中止 by F3, then by its button: the "*" row keeps the stores
+                                  lstTenpo.Add(sheet(0, "TenpoCD").Text)
+                                  Find(Of Button)(f, "btnCancel").PerformClick()
+                                  lstTenpo.Add(sheet(0, "TenpoCD").Text)
                                   Type(f, "1") : Key(f, Keys.Tab) : Type(f, "1") : Key(f, Keys.Tab) : Type(f, "6") : Key(f, Keys.Tab, Keys.Tab)
                                   Key(f, Keys.Enter)                                      ' TENPO: the split
                                   lstTenpo.Add(sheet(0, "TenpoKOSU").Text)
@@ -497,7 +513,7 @@ Public Class JobsTests
         Key(mfrm, Keys.Enter)
         Key(mfrm, Keys.F12)
         AssertSteps()
-        Assert.Equal({"201/202/", "4/2/"}, lstTenpo)
+        Assert.Equal({"201/202/", "201/202/", "201/202/", "4/2/"}, lstTenpo)
         Assert.Equal({"分配の総数が発注数量よりも多いです。", "新規登録処理　を実行してもいよろしいですか？"}, mlstMsg)
         Assert.Equal({"201|4", "202|2"}, Rows($"SELECT OUTTENPO, KOSU::INT FROM BUNPAI WHERE DENP = {strDenp} ORDER BY OUTTENPO"))
     End Sub
