@@ -138,27 +138,27 @@ Public Class DialogsTests
             frm.gintIn処理日付 = 99999999 : frm.gintIn伝票日付 = 99999999
             frm.gintIn店舗 = 0 : frm.glngIn担当者 = 0 : frm.gintIn伝票番号 = 0 : frm.gintIn仕入先 = 0
             Dim lstRows As New List(Of String)
-            Dim strKey As Keys = Keys.Escape
+            Dim enmKey As Keys = Keys.Escape
             Dim Rows = Sub(f As Form)
                            lstRows.Clear()
                            For Each itm As ListViewItem In Find(Of ListView)(f, "lvwList").Items
                                lstRows.Add(String.Join("|", itm.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)))
                            Next
-                           Press(Find(Of ListView)(f, "lvwList"), strKey)
+                           Press(Find(Of ListView)(f, "lvwList"), enmKey)
                        End Sub
             Assert.True(Drive(Sub() frm.ShowDialog(), Rows))
             Assert.False(frm.gblnOutFlag)
             Assert.Equal({"2024/05/02|2|1|20|2|1|1|5", "2024/05/01|1|1|10|1|2 佐藤花子|2|7"}, lstRows)
 
             frm.gintIn店舗 = 1 : frm.gintIn仕入先 = 10
-            strKey = Keys.Enter
+            enmKey = Keys.Enter
             Assert.True(Drive(Sub() frm.ShowDialog(), Rows))
             Assert.Single(lstRows)
             Assert.True(frm.gblnOutFlag)
             Assert.Equal({1, 20240501, 1, 1, 10}, {frm.gintOut区分, frm.gintOut処理日付, frm.gintOut店舗, frm.gintOut伝票番号, frm.gintOut仕入先})
 
             frm.gintIn処理日付 = 20240502
-            strKey = Keys.Escape
+            enmKey = Keys.Escape
             Assert.True(Drive(Sub() frm.ShowDialog(), Rows))
             Assert.Empty(lstRows)
             Assert.False(frm.gblnOutFlag)

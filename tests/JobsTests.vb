@@ -2,7 +2,7 @@ Imports System.Data.OracleClient
 Imports System.Reflection
 Imports GrapeCity.Win.ElTabelle
 
-' The jobs of issue 8, each run on a fresh main form (frmSK0209) as a user runs it: keys go to the
+' The program's jobs, each run on a fresh main form (frmSK0209) as a user runs it: keys go to the
 ' focused control as window messages (down, character, up); the modal dialogs are driven, in order,
 ' from timers that find them open; a dialog open for 10 s is closed so that a broken step fails
 ' instead of hanging. Results are read on the screen and in the database.
@@ -256,7 +256,7 @@ Public Class JobsTests
 #End Region
 
     <Fact>
-    Public Sub Job1_StartShowsStaffNextSlipNumberNewMode()
+    Public Sub StartShowsStaffNextSlipNumberNewMode()
         StartMain()
         Assert.Equal({"1", "山田太郎"}, {mfrm.CntHP.mcntHP_NAME(8), mfrm.CntHP.mcntHP_NAME(9)})
         Assert.Equal("[ 新規処理 ]", mfrm.lbl処理区分.Text)
@@ -269,7 +269,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job2_HeaderByCodeSearchComboAndCalendarAndItsRefusals()
+    Public Sub HeaderByCodeSearchComboAndCalendarAndItsRefusals()
         StartMain()
         Enter(mfrm, "", "", "", "")
         Press(mfrm, Keys.Back, ChrW(8))                                 ' no date: Enter on the date refuses
@@ -317,7 +317,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job3_NewSlipSavedWithItsLinesAndNextNumberShown()
+    Public Sub NewSlipSavedWithItsLinesAndNextNumberShown()
         StartMain()
         Dim strDenp = mfrm.txtDenp.Text
         NewSlipHeader()
@@ -356,7 +356,7 @@ Public Class JobsTests
 
     ' A brand that takes prices with tax (内税): 上代 and 下代率 typed with tax, the prices without tax follow.
     <Fact>
-    Public Sub Job3_PricesOfAnInTaxBrandTypedWithTax()
+    Public Sub PricesOfAnInTaxBrandTypedWithTax()
         StartMain()
         Enter(mfrm, "1", "20", "", "", "", "B2001")
         Key(mfrm, Keys.Tab)
@@ -368,7 +368,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job4_ItemInfoOfAnUnknownItemCheckedAndWrittenToTheLine()
+    Public Sub ItemInfoOfAnUnknownItemCheckedAndWrittenToTheLine()
         StartMain()
         NewSlipHeader()
         Enter(mfrm, "Z9001", "1", "新型シャツ")                         ' not in the master: item type 1 and a name typed
@@ -416,7 +416,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job5_SizeColourLinesRemainderDeletedLineAndSideWindow()
+    Public Sub SizeColourLinesRemainderDeletedLineAndSideWindow()
         Exec("INSERT INTO HACYU (KAISYA, S_DATE, TENPO, KUBN, SIIRE, DENP, GYO, HINBAN, SIZENO, COLONO) VALUES (8, 20200101, 1, 1, 10, 1, 1, 'A1002', 4, 5)")
         Try
             StartMain()
@@ -457,7 +457,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job5_ColourSearchByName()
+    Public Sub ColourSearchByName()
         StartMain()
         NewSlipHeader()
         LineToDetail("A1002", "1")
@@ -474,7 +474,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job6_DistributionToSelectedStoresSavedWithTheSlip()
+    Public Sub DistributionToSelectedStoresSavedWithTheSlip()
         StartMain()
         Dim strDenp = mfrm.txtDenp.Text
         Enter(mfrm, "1", "10", "", "")
@@ -519,7 +519,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job7_ChangeLoadsASlipByItsKeysEditedAndUpdated()
+    Public Sub ChangeLoadsASlipByItsKeysEditedAndUpdated()
         Dim strDenp = SavedSlip()
         StartMain()
         OnPassWord("9999")
@@ -544,7 +544,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job8_DeleteASlipFoundBySlipSearch()
+    Public Sub DeleteASlipFoundBySlipSearch()
         Dim strDenp = SavedSlip()
         StartMain()
         OnPassWord("9999")
@@ -569,7 +569,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job9_StaffChangeWithItsPassword()
+    Public Sub StaffChangeWithItsPassword()
         StartMain()
         OnSearch("2")
         OnPassWord("1111")                                              ' wrong: refused, searched again
@@ -584,7 +584,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job10_ScreenSettingsSavedAndApplied()
+    Public Sub ScreenSettingsSavedAndApplied()
         StartMain()
         OnPassWord("9999")
         OnDialog("frmSK0209_設定", Sub(f)
@@ -608,7 +608,7 @@ Public Class JobsTests
     End Sub
 
     <Fact>
-    Public Sub Job11_CancelNewModeAndEndWritingTheStaffBack()
+    Public Sub CancelNewModeAndEndWritingTheStaffBack()
         IO.File.WriteAllText(mstrDir & "/NNS_MATE.xml", IO.File.ReadAllText(mstrDir & "/NNS_MATE.xml").Replace("<Xml担当者>1<", "<Xml担当者>01<"))
         StartMain()
         Dim strDenp = mfrm.txtDenp.Text

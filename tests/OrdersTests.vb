@@ -72,12 +72,12 @@ Public Class OrdersTests
                 m.intchkDelete = If(rows(r).intchkDelete = 1 Or en.DEL = 1, 1, 0)
                 If k > 0 Then m.intHINBAN_Flag = 0
                 If m.intchkDelete = 0 Then
-                    Dim s() As String = en.TenpoCD.Split("/"c), q() As String = en.TenpoKOSU.Split("/"c)
-                    ReDim Preserve obj.mudtMD(intMD + s.Length - 1)
-                    For ii As Integer = 0 To s.Length - 2
+                    Dim strCD() As String = en.TenpoCD.Split("/"c), strKOSU() As String = en.TenpoKOSU.Split("/"c)
+                    ReDim Preserve obj.mudtMD(intMD + strCD.Length - 1)
+                    For i As Integer = 0 To strCD.Length - 2
                         intMD += 1
                         obj.mudtMD(intMD) = New clsHACY.ClsHACY.Data_D With {.intLine = intM, .strHinban = m.strHINBAN,
-                            .intColono = m.intCOLONO, .intSizeno = m.intSIZENO, .lngJAN = m.lngJAN, .intOutTenpo = CInt(s(ii)), .intKosu = CInt(q(ii))}
+                            .intColono = m.intCOLONO, .intSizeno = m.intSIZENO, .lngJAN = m.lngJAN, .intOutTenpo = CInt(strCD(i)), .intKosu = CInt(strKOSU(i))}
                     Next
                 End If
                 obj.mudtM(intM) = m
