@@ -295,57 +295,55 @@ Partial Public Class frmSK0209
 #Region "表示: To subDisp_MrsGrid"
 
     Private Sub subDisp_MrsGrid(ByVal udtkey As clsHACY.ClsHACY.Data_Key, ByVal intReadMax As Integer)
-        Dim strHinNM As String = ""
-
         Dim decKOSU As Decimal
         Dim decDKIN As Decimal                                      '        EL丸め誤差対応 2005/07/19
         Dim decUKIN As Decimal                                      '        EL丸め誤差対応 2005/07/19
         Dim intRow As Integer
-        Dim varRef As GrapeCity.Win.ElTabelle.Editors.ButtonEditor
+        Dim btnEditor As GrapeCity.Win.ElTabelle.Editors.ButtonEditor
 
         'スプレッドシート表示設定
         mrsMEISAI.MaxMRows = intReadMax + 1           '取得件数の表示用Rowを作成／＋１は最終Rowの*表示分
 
         For intRow = 1 To intReadMax
-            Dim intMudtRow As Integer = intRow - 1
+            Dim intMrsRow As Integer = intRow - 1
             '表示設定
             With gudtMeisai(intRow)
                 .intLine = intRow
-                mrsMEISAI(intMudtRow, "HINBAN_CD").Text = .strHINBAN
-                mrsMEISAI(intMudtRow, "HINBAN_NM").Text = .strNAME
-                mrsMEISAI(intMudtRow, "ITEM").Text = .intBUMON.ToString.PadLeft(4) + " : " + fncGetNM_MyTable(gdtbBUMON, .intBUMON)
-                mrsMEISAI(intMudtRow, "NDATE").Text = Format(.intNDATE, "0000/00/00")
-                mrsMEISAI(intMudtRow, "NDATE1").Text = Format(.intNDATE1, "0000/00/00")
-                mrsMEISAI(intMudtRow, "GENKA").Value = .intGENKA
-                mrsMEISAI(intMudtRow, "PRES").Value = .intPRES
+                mrsMEISAI(intMrsRow, "HINBAN_CD").Text = .strHINBAN
+                mrsMEISAI(intMrsRow, "HINBAN_NM").Text = .strNAME
+                mrsMEISAI(intMrsRow, "ITEM").Text = .intBUMON.ToString.PadLeft(4) + " : " + fncGetNM_MyTable(gdtbBUMON, .intBUMON)
+                mrsMEISAI(intMrsRow, "NDATE").Text = Format(.intNDATE, "0000/00/00")
+                mrsMEISAI(intMrsRow, "NDATE1").Text = Format(.intNDATE1, "0000/00/00")
+                mrsMEISAI(intMrsRow, "GENKA").Value = .intGENKA
+                mrsMEISAI(intMrsRow, "PRES").Value = .intPRES
                 ' The quantity comes from the colour/size entries and is written to both
                 ' gudtMeisai and the grid, so the two copies agree.
                 decKOSU = fncGetKOSU(glstMrsSub(intRow))             '数量計算処理
 
-                gudtMeisai(intMudtRow + 1).decKOSU = decKOSU        '２重データ（In Gridと固定フィールド）の不整合を解消する
+                gudtMeisai(intMrsRow + 1).decKOSU = decKOSU        '２重データ（In Gridと固定フィールド）の不整合を解消する
 
-                mrsMEISAI(intMudtRow, "KOSU").Value = gudtMeisai(intMudtRow + 1).decKOSU
+                mrsMEISAI(intMrsRow, "KOSU").Value = gudtMeisai(intMrsRow + 1).decKOSU
 
                 If .intTAXKUBN = 0 Then         'SIRTAX             '消費税の"のし"計算対応 2005/08/30
-                    mrsMEISAI(intMudtRow, "DKIN").Value = .decDKIN
-                    mrsMEISAI(intMudtRow, "UKIN").Value = .decUKIN
-                    mrsMEISAI(intMudtRow, "DKEI").Value = .decDKIN * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
-                    mrsMEISAI(intMudtRow, "UKEI").Value = .decUKIN * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
+                    mrsMEISAI(intMrsRow, "DKIN").Value = .decDKIN
+                    mrsMEISAI(intMrsRow, "UKIN").Value = .decUKIN
+                    mrsMEISAI(intMrsRow, "DKEI").Value = .decDKIN * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
+                    mrsMEISAI(intMrsRow, "UKEI").Value = .decUKIN * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
 
                 Else                            'SIRTAX             '消費税の"のし"計算対応 2005/08/30
-                    mrsMEISAI(intMudtRow, "DKIN").Value = .decDKINS
-                    mrsMEISAI(intMudtRow, "UKIN").Value = .decUKINS
-                    mrsMEISAI(intMudtRow, "DKEI").Value = .decDKINS * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
-                    mrsMEISAI(intMudtRow, "UKEI").Value = .decUKINS * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
+                    mrsMEISAI(intMrsRow, "DKIN").Value = .decDKINS
+                    mrsMEISAI(intMrsRow, "UKIN").Value = .decUKINS
+                    mrsMEISAI(intMrsRow, "DKEI").Value = .decDKINS * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
+                    mrsMEISAI(intMrsRow, "UKEI").Value = .decUKINS * decKOSU                '        EL丸め誤差対応 2005/07/22 DKEI,UKEI
 
                 End If
 
                 '単品_構成比=発注構成比                    '        D価･消費増：税率計算 2005/08/22
-                decDKIN = mrsMEISAI(intMudtRow, "DKIN").Value                                  '        EL丸め誤差対応 2005/07/19
-                decUKIN = mrsMEISAI(intMudtRow, "UKIN").Value                                  '        EL丸め誤差対応 2005/07/19
+                decDKIN = mrsMEISAI(intMrsRow, "DKIN").Value                                  '        EL丸め誤差対応 2005/07/19
+                decUKIN = mrsMEISAI(intMrsRow, "UKIN").Value                                  '        EL丸め誤差対応 2005/07/19
                 If 0 < decUKIN Then                                                         '        EL丸め誤差対応 2005/07/19
-                    mrsMEISAI(intMudtRow, "DKIN_RITU").Value = decDKIN * 100 / decUKIN         '        EL丸め誤差対応 2005/07/19
-                    mrsMEISAI(intMudtRow, "OLD_RITU").Value = mrsMEISAI(intMudtRow, "DKIN_RITU").Value    '        EL丸め誤差対応 2005/07/19
+                    mrsMEISAI(intMrsRow, "DKIN_RITU").Value = decDKIN * 100 / decUKIN         '        EL丸め誤差対応 2005/07/19
+                    mrsMEISAI(intMrsRow, "OLD_RITU").Value = mrsMEISAI(intMrsRow, "DKIN_RITU").Value    '        EL丸め誤差対応 2005/07/19
                 End If
 
                 ' Each pass overwrites this, so it ends as the MGYO of the last loaded row. It is
@@ -353,15 +351,15 @@ Partial Public Class frmSK0209
                 gintLastMGYO = .intMGYO                             '旧行の場合も設定する(存在するデータの、最大レコードNo)
 
                 ' A line with a purchase end date is disabled for editing.
-                If 0 < .intSIENDDATE Then subDisable仕入済行(intMudtRow)
+                If 0 < .intSIENDDATE Then subDisable仕入済行(intMrsRow)
 
-                varRef = mrsMEISAI(intMudtRow, "HINBAN_INFO").Editor
-                varRef.ForeColor = Color.Blue
-                mrsMEISAI(intMudtRow, "HINBAN_INFO").Editor = varRef
+                btnEditor = mrsMEISAI(intMrsRow, "HINBAN_INFO").Editor
+                btnEditor.ForeColor = Color.Blue
+                mrsMEISAI(intMrsRow, "HINBAN_INFO").Editor = btnEditor
 
-                varRef = mrsMEISAI(intMudtRow, "MEISAI").Editor
-                varRef.ForeColor = Color.Blue
-                mrsMEISAI(intMudtRow, "MEISAI").Editor = varRef
+                btnEditor = mrsMEISAI(intMrsRow, "MEISAI").Editor
+                btnEditor.ForeColor = Color.Blue
+                mrsMEISAI(intMrsRow, "MEISAI").Editor = btnEditor
             End With
         Next
 

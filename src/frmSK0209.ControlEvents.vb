@@ -15,11 +15,11 @@ Partial Public Class frmSK0209
 
     Private Sub txtSiire_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSiire.KeyDown
         Dim lngValue As Long
-        Dim intSet As Int32
+        Dim intKIND As Int32
 
         If e.KeyCode = Keys.Home Then
-            intSet = 8
-            lngValue = fnc検索ByMasterGet(intSet, lblSiireNM)
+            intKIND = 8
+            lngValue = fnc検索ByMasterGet(intKIND, lblSiireNM)
             ' -1 means the search was closed without a choice. The code in the box is looked up
             ' again either way.
             If lngValue > -1 Then
@@ -36,11 +36,11 @@ Partial Public Class frmSK0209
 
     Private Sub txtSiire_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSiire.DoubleClick, lblSiireCD.Click
         Dim lngValue As Long
-        Dim intSet As Int32
+        Dim intKIND As Int32
 
-        intSet = 8
+        intKIND = 8
         If txtSiire.Enabled = True Then
-            lngValue = fnc検索ByMasterGet(intSet, lblSiireNM)
+            lngValue = fnc検索ByMasterGet(intKIND, lblSiireNM)
             If lngValue > -1 Then
                 txtSiire.Text = lngValue.ToString
             End If
@@ -57,11 +57,11 @@ Partial Public Class frmSK0209
 
     Private Sub txtTanto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtTanto.KeyDown
         Dim lngValue As Long
-        Dim intSet As Int32
+        Dim intKIND As Int32
 
         If e.KeyCode = Keys.Home Then
-            intSet = 14
-            lngValue = fnc検索ByMasterGet(intSet, lblTantoNM)
+            intKIND = 14
+            lngValue = fnc検索ByMasterGet(intKIND, lblTantoNM)
             If lngValue > -1 Then
                 txtTanto.Text = lngValue.ToString
             Else
@@ -74,11 +74,11 @@ Partial Public Class frmSK0209
 
     Private Sub txtTanto_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTanto.DoubleClick, lblTantoCD.Click
         Dim lngValue As Long
-        Dim intSet As Int32
+        Dim intKIND As Int32
 
-        intSet = 14
+        intKIND = 14
         If txtTanto.Enabled = True Then
-            lngValue = fnc検索ByMasterGet(intSet, lblTantoNM)
+            lngValue = fnc検索ByMasterGet(intKIND, lblTantoNM)
             If lngValue > -1 Then
                 txtTanto.Text = lngValue.ToString
                 txtBiko.Focus()
@@ -363,18 +363,18 @@ Partial Public Class frmSK0209
         Dim blnOK As Boolean
         Dim strSubMsg As String
         Dim btnEditor As ButtonEditor
-        Dim intCol As Int32
+        Dim intBUMON As Int32
         Dim colOld As System.Drawing.Color
 
         ' Val turns non-numeric item text into 0.
-        intCol = Val(mrsMEISAI(intMRow, "ITEM").Text)
+        intBUMON = Val(mrsMEISAI(intMRow, "ITEM").Text)
         colOld = mrsMEISAI.MRows(intMRow).BackColor
 
         ' The ITEM code for the configured company is looked up first. On failure nothing has been
         ' highlighted yet, so no color needs restoring.
         gobjBumon.mudtBUMON = New clsBUMON.mclsBUMON.Data(0) {}
         gobjBumon.mudtBUMON(0).mintKAISYA = gintIni会社
-        gobjBumon.mudtBUMON(0).mintCD = intCol
+        gobjBumon.mudtBUMON(0).mintCD = intBUMON
         blnOK = gobjBumon.fnc部門_get()
 
         If blnOK = False Then
@@ -612,7 +612,7 @@ Partial Public Class frmSK0209
     End Function
 
     Private Function fncCell_HINBAN(ByVal intMRow As Int32, ByVal strHINBAN As String) As Boolean
-        Dim intMRowNext As Int32
+        Dim intRtn As Int32
         Dim strSubMsg As String = ""
         Dim btnEditor As ButtonEditor
 
@@ -624,11 +624,11 @@ Partial Public Class frmSK0209
         End If
 
         '重複チェック
-        intMRowNext = fncCheckSameHINBAN(strHINBAN, intMRow)
+        intRtn = fncCheckSameHINBAN(strHINBAN, intMRow)
         ' fncCheckSameHINBAN returns the 0-based row holding the same code, or -1. The message
         ' shows it 1-based.
-        If intMRowNext > -1 Then
-            strSubMsg = "既に同じ品番コードが " & (intMRowNext + 1).ToString & "行目に在ります。"
+        If intRtn > -1 Then
+            strSubMsg = "既に同じ品番コードが " & (intRtn + 1).ToString & "行目に在ります。"
             Call MessageBox.Show(strSubMsg, "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return False
         End If
@@ -637,17 +637,17 @@ Partial Public Class frmSK0209
         '------------------------------------------------------
         '品番情報が有った場合はアイテム属性をセットする
         '------------------------------------------------------
-        intMRowNext = fncCheck_品番Table(intMRow, strHINBAN)
+        intRtn = fncCheck_品番Table(intMRow, strHINBAN)
         ' 1 means the code is in the master (item attributes are copied and the button turns blue)
         ' and 0 means it is not (red). Any other result leaves the button as it was.
-        If intMRowNext = 1 Then
+        If intRtn = 1 Then
             ' The result is ignored. Only the attribute setting matters here.
             fncCell_ITEM(intMRow, gudtMeisai(intMRow + 1).intBUMON)
 
             btnEditor.ForeColor = Color.Blue
             mrsMEISAI(intMRow, "HINBAN_INFO").Editor = btnEditor
             mblnHINBAN_INFO = True
-        ElseIf intMRowNext = 0 Then
+        ElseIf intRtn = 0 Then
             btnEditor.ForeColor = Color.Red
             mrsMEISAI(intMRow, "HINBAN_INFO").Editor = btnEditor
         End If

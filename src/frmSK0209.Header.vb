@@ -288,7 +288,7 @@ Partial Public Class frmSK0209
 
     Private Sub subSet画面項目属性(ByVal intI As Integer,
                                    ByVal lbl項目名 As Label,
-                                   ByVal NnsTxt As Control,
+                                   ByVal ctl項目 As Control,
                                    Optional ByVal lblコメント As Label = Nothing)
         '-----------------------------------------------------------------------
         '　機能　　：　使用項目にて画面項目属性セットする
@@ -298,7 +298,7 @@ Partial Public Class frmSK0209
         '-----------------------------------------------------------------------
 
         If lbl項目名 IsNot Nothing Then lbl項目名.Visible = False
-        NnsTxt.Visible = False
+        ctl項目.Visible = False
         If lblコメント IsNot Nothing Then lblコメント.Visible = False
         '----------------------------------------------------------------------
         Dim intINDEX As Integer
@@ -310,13 +310,13 @@ Partial Public Class frmSK0209
         If gudt項目Data(intINDEX).intLevel > 0 Then
 
             If lbl項目名 IsNot Nothing Then lbl項目名.Visible = True
-            NnsTxt.Visible = True
+            ctl項目.Visible = True
 
             If lbl項目名 IsNot Nothing Then lbl項目名.Text = Trim(gudt項目Data(intINDEX).strName)                                                   ' 項目名称 
-            NnsTxt.TabIndex = gudt項目Data(intINDEX).intIndex
+            ctl項目.TabIndex = gudt項目Data(intINDEX).intIndex
             ' A tab-stop value of 0 takes the control out of the Tab order. Any other value
             ' keeps it in.
-            NnsTxt.TabStop = If(gudt項目Data(intINDEX).intTabStop = 0, False, True)
+            ctl項目.TabStop = If(gudt項目Data(intINDEX).intTabStop = 0, False, True)
 
             If lblコメント IsNot Nothing Then lblコメント.Visible = True                                                   ' 項目名称 
 
@@ -530,20 +530,18 @@ Partial Public Class frmSK0209
         '-----------------------------------------------------------------------
         '　機能説明：　仕入先マスタから指定仕入先を取得する
         '-----------------------------------------------------------------------
-        Dim Init As Boolean = False
-        Dim strSQL As String = ""
-        Dim strWrk As String = ""
+        Dim blnRtn As Boolean = False
 
         ' The shared supplier buffer is cut down to a single entry, keyed by company and
         ' supplier code.
         ReDim gobjSiire.mudtSIIRE(0)
         gobjSiire.mudtSIIRE(0).mintKAISYA = gintIni会社  ' 環境設定から
         gobjSiire.mudtSIIRE(0).mintCD = intSiire
-        Init = gobjSiire.fnc仕入先_get()
+        blnRtn = gobjSiire.fnc仕入先_get()
 
         ' Tax and order settings are copied into the globals only when the supplier is found.
         ' On a miss they keep the previous supplier's values.
-        If Init = True Then
+        If blnRtn = True Then
             lblSiireNM.Text = gobjSiire.mudtSIIRE(0).mstrNM.TrimEnd
             lblSOUGAKU.Text = ""
             ' A SOUGAKU value of 1 marks the supplier as tax-inclusive. Any other value leaves
@@ -559,7 +557,7 @@ Partial Public Class frmSK0209
 
         lblSiireNM.Refresh()
         lblSOUGAKU.Refresh()
-        Return Init
+        Return blnRtn
     End Function
 
     Public Function fncGetNM(ByVal bln未登録_許可 As Boolean, sender As Object, ByRef strNM As String, ByVal dtb As DataTable) As Integer
@@ -569,7 +567,7 @@ Partial Public Class frmSK0209
 
         '---------------------------------------------------------------------
         Dim strNme As String = ""
-        Dim objCnt As Object
+        Dim objCD As Object
         Dim txt As NnsTextBox.NnsTextBox = CType(sender, NnsTextBox.NnsTextBox)
         Dim intRTN As Integer = 0
         '---------------------------------------------------------------------
@@ -582,11 +580,11 @@ Partial Public Class frmSK0209
             txt.Focus()
             mblnERR_On = True
         Else
-            objCnt = CType(txt.Text, Object)
-            strNme = fncGetNM_MyTable(dtb, objCnt)
+            objCD = txt.Text
+            strNme = fncGetNM_MyTable(dtb, objCD)
 
             If strNme <> "未登録" Then
-                txt.Text = objCnt.ToString
+                txt.Text = objCD.ToString
                 mblnERR_On = False
                 strNM = strNme
                 intRTN = 1

@@ -21,26 +21,26 @@ Partial Public Class frmSK0209
                             ByVal udtMrsSub As MrsSub, _
                             ByVal udtMeisai As clsHACY.ClsHACY.Data_M)
 
-        Dim s() As String
-        Dim str() As String
-        Dim KOSU() As String
+        Dim strCD() As String
+        Dim strNM() As String
+        Dim strKOSU() As String
 
-        Dim intIDX As Integer
+        Dim intTenpoCnt As Integer
         Dim ii As Integer
 
         ' Each split string ends with "/", so Split returns one empty element after the last
-        ' store. That makes intIDX the number of real stores: for "12/15/", Split gives three
-        ' parts, intIDX is 2, and two rows are added.
-        s = udtMrsSub.strTenpoCD.Split("/"c)
-        str = udtMrsSub.strTenpoNM.Split("/"c)
-        KOSU = udtMrsSub.strTenpoKOSU.Split("/"c)
-        intIDX = s.Length - 1
+        ' store. That makes intTenpoCnt the number of real stores: for "12/15/", Split gives three
+        ' parts, intTenpoCnt is 2, and two rows are added.
+        strCD = udtMrsSub.strTenpoCD.Split("/"c)
+        strNM = udtMrsSub.strTenpoNM.Split("/"c)
+        strKOSU = udtMrsSub.strTenpoKOSU.Split("/"c)
+        intTenpoCnt = strCD.Length - 1
 
         ' Grows the array by exactly the number of stores. The loop below fills indexes
-        ' intLastMD+1 through intLastMD+intIDX, and intLastMD is returned through ByRef as the new
+        ' intLastMD+1 through intLastMD+intTenpoCnt, and intLastMD is returned through ByRef as the new
         ' last index.
-        ReDim Preserve gobjHACY.mudtMD(intLastMD + intIDX)
-        For ii = 0 To intIDX - 1
+        ReDim Preserve gobjHACY.mudtMD(intLastMD + intTenpoCnt)
+        For ii = 0 To intTenpoCnt - 1
             intLastMD += 1
             With gobjHACY
                 .mudtMD(intLastMD).intLine = udtMeisai.intLine
@@ -49,8 +49,8 @@ Partial Public Class frmSK0209
                 .mudtMD(intLastMD).intSizeno = udtMeisai.intSIZENO
                 .mudtMD(intLastMD).lngJAN = udtMeisai.lngJAN
 
-                .mudtMD(intLastMD).intOutTenpo = CInt(s(ii))
-                .mudtMD(intLastMD).intKosu = CInt(KOSU(ii))
+                .mudtMD(intLastMD).intOutTenpo = CInt(strCD(ii))
+                .mudtMD(intLastMD).intKosu = CInt(strKOSU(ii))
             End With
         Next
 
@@ -72,13 +72,13 @@ Partial Public Class frmSK0209
         Dim intFLG_Tag As Integer
         Dim blnTAG_Check As Boolean
 
-        Dim intJANCHK As Integer
+        Dim intMGYOCHK As Integer
         Dim udtBUNPAI As DistriTenpo
 
         Dim mrs_Sub As New MrsSub
 
         intIDX = 0
-        intJANCHK = -1
+        intMGYOCHK = -1
 
         ' There are never more groups than read rows, so intReadMax slots are enough. Index 0
         ' stays unused, matching gudtMeisai.
@@ -88,8 +88,8 @@ Partial Public Class frmSK0209
 
             ' Rows sharing intMGYO are folded into one grid row only when they are consecutive, so
             ' mudtM must come ordered by MGYO. The first row always starts a group because
-            ' intJANCHK begins at -1.
-            If gobjHACY.mudtM(ii).intMGYO <> intJANCHK Then
+            ' intMGYOCHK begins at -1.
+            If gobjHACY.mudtM(ii).intMGYO <> intMGYOCHK Then
                 intIDX += 1
                 '配列オーバーの場合、サイズを拡張する。
                 If gudtMeisai.Length <= intIDX Then
@@ -113,7 +113,7 @@ Partial Public Class frmSK0209
                     gudtMeisai(intIDX).strNAME = ""
                     gudtMeisai(intIDX).intHINBAN_Flag = 2
                 End If
-                intJANCHK = gobjHACY.mudtM(ii).intMGYO
+                intMGYOCHK = gobjHACY.mudtM(ii).intMGYO
             End If
 
             ' Only a positive end date overwrites. A zero from a later row of the same group keeps
@@ -337,21 +337,21 @@ Partial Public Class frmSK0209
     Private Function fncCheckValue() As Integer
 
         Dim ii As Integer
-        Dim cTxt As ButtonEditor
+        Dim btnEditor As ButtonEditor
 
         ' Red text in either editor marks a failed master check. Returns the first bad zero-based
         ' grid row, or -1.
         For ii = 0 To mrsMEISAI.MaxMRows - 2
 
-            cTxt = DirectCast(mrsMEISAI(ii, "HINBAN_INFO").Editor, ButtonEditor)
+            btnEditor = DirectCast(mrsMEISAI(ii, "HINBAN_INFO").Editor, ButtonEditor)
             ' 品番用の場合マスターチェックエラーの確認
-            If cTxt.ForeColor = Drawing.Color.Red Then
+            If btnEditor.ForeColor = Drawing.Color.Red Then
                 Return ii
             End If
 
-            cTxt = DirectCast(mrsMEISAI(ii, "MEISAI").Editor, ButtonEditor)
+            btnEditor = DirectCast(mrsMEISAI(ii, "MEISAI").Editor, ButtonEditor)
             ' 明細部の場合マスターチェックエラーの確認
-            If cTxt.ForeColor = Drawing.Color.Red Then
+            If btnEditor.ForeColor = Drawing.Color.Red Then
                 Return ii
             End If
 
@@ -514,7 +514,7 @@ Partial Public Class frmSK0209
 
     Private Sub sub表示_1伝票()
 
-        Dim intLastCol As Integer
+        Dim intMeisaiCnt As Integer
         Dim strMSG As String
 
         strMSG = ""
@@ -523,7 +523,7 @@ Partial Public Class frmSK0209
         gintReadMax = gobjHACY.mintM_Raed_Max
 
 
-        intLastCol = fncToMeisaiFromObjHacy(gobjHACY.mudtKey, _
+        intMeisaiCnt = fncToMeisaiFromObjHacy(gobjHACY.mudtKey, _
                                    gintReadMax)
 
         If fncGetSiireInfo(gobjHACY.mudtKey.intSIIRE) = False Then
@@ -542,7 +542,7 @@ Partial Public Class frmSK0209
             .txtBiko.Text = gudtMeisai(1).strMEMO1
         End With
 
-        Call subDisp_MrsGrid(gobjHACY.mudtKey, intLastCol)
+        Call subDisp_MrsGrid(gobjHACY.mudtKey, intMeisaiCnt)
 
         ' 合計行を設定する為に、行を１行増やさなければならない
         Call subTotal_Mrs()

@@ -255,14 +255,14 @@ Public Class frm分配店舗
         Dim cnt As Integer
         Dim int発注合計 As Integer = 0
         Dim str As String
-        Dim str_CD As String = ""
+        Dim strKOSU As String = ""
         mstrCD = ""
         mstrNM = ""
         For cnt = 0 To mrsTenpo.MaxMRows - 1
             mstrCD = mstrCD & mrsTenpo.Item(cnt, "CD").Text & "/"              '店舗CD
             mstrNM = mstrNM & mrsTenpo.Item(cnt, "NM").Text & "/"              '店舗名
             str = mrsTenpo.Item(cnt, "KOSU").Text
-            str_CD = str_CD & str & "/"                                         '個数
+            strKOSU = strKOSU & str & "/"                                         '個数
             int発注合計 = int発注合計 + fncCheck_CInt(str)  '個数： 発行のために分配した総数
         Next
 
@@ -274,7 +274,7 @@ Public Class frm分配店舗
             Return False
         End If
 
-        mstrKOSU = str_CD
+        mstrKOSU = strKOSU
         Return True
 
     End Function

@@ -168,10 +168,10 @@ Public Class frm品番情報
     '＊＊＊詳細
     Private Sub txt詳細_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt詳細1.Validated, txt詳細2.Validated, txt詳細3.Validated, txt詳細4.Validated, txt詳細5.Validated, txt詳細6.Validated
         Dim intIndX As Integer
-        Dim txtヒンバン As Control
+        Dim txt詳細 As Control
         intIndX = CInt(CType(sender, Control).Tag)
-        txtヒンバン = CType(sender, Control)
-        mlbl詳細_NM(intIndX).Text = fncGetNM_MyTable(gdtbKIKAK(intIndX), (fncCheck_CInt(txtヒンバン.Text)))
+        txt詳細 = CType(sender, Control)
+        mlbl詳細_NM(intIndX).Text = fncGetNM_MyTable(gdtbKIKAK(intIndX), (fncCheck_CInt(txt詳細.Text)))
     End Sub
 
     '＊＊＊品番区分
@@ -472,16 +472,16 @@ Public Class frm品番情報
     Private Function fncCheck_txtValue() As Integer
         'RETURN
         '0:OK
-        Dim strMSg As String
+        Dim strNM As String
         Dim intValue As Integer
         '季節
-        strMSg = ""
+        strNM = ""
         intValue = fncCheck_CInt(txt季節.Text)
-        strMSg = fncGetNM_MyTable(gdtb季節, (intValue))
+        strNM = fncGetNM_MyTable(gdtb季節, (intValue))
 
         ' fncGetNM_MyTable signals an unknown code by returning "未登録", so every check compares
         ' against that exact text. A season of 0 passes even when unregistered.
-        If strMSg = "未登録" AndAlso 0 < intValue Then
+        If strNM = "未登録" AndAlso 0 < intValue Then
             Return 1
         End If
         '買取委託
@@ -495,8 +495,8 @@ Public Class frm品番情報
         ' exist in gdtbKIKAK(1).
         If gobjBumon.mudtBUMON(0).mintZONE = 0 AndAlso intValue = 0 Then
         Else
-            strMSg = fncGetNM_MyTable(gdtbKIKAK(1), (intValue))
-            If strMSg = "未登録" Then Return 11
+            strNM = fncGetNM_MyTable(gdtbKIKAK(1), (intValue))
+            If strNM = "未登録" Then Return 11
         End If
 
         intValue = fncCheck_CInt(txt詳細2.Text)
@@ -541,15 +541,15 @@ Public Class frm品番情報
         End If
         '品番区分
         intValue = fncCheck_CInt(txt品番区分.Text)
-        strMSg = fncGetNM_MyTable(gdtb品番区分名, (intValue))
+        strNM = fncGetNM_MyTable(gdtb品番区分名, (intValue))
         ' Product category and tag type have no zero exemption: 0 fails unless the table resolves
         ' it.
-        If strMSg = "未登録" Then Return 20
+        If strNM = "未登録" Then Return 20
 
         'タグ種別
         intValue = fncCheck_CInt(txtタグ種別.Text)
-        strMSg = fncGetNM_MyTable(gdtbLABEL, (intValue))
-        If strMSg = "未登録" Then Return 21
+        strNM = fncGetNM_MyTable(gdtbLABEL, (intValue))
+        If strNM = "未登録" Then Return 21
 
         Return 0
 

@@ -135,7 +135,7 @@ Namespace Global.clsHACY
                 Dim cmd As OracleCommand = fncCmd(SQL, trn, mintKaisya)
                 cmd.Parameters.Add("DELDATE", OracleType.Number).Value = intDate
                 cmd.ExecuteNonQuery()
-                SQL = sub分配タグ削除(trn)
+                SQL = fnc分配タグ削除(trn)
                 trn.Commit()
                 Return True
             Catch ex As Exception
@@ -243,7 +243,7 @@ Namespace Global.clsHACY
                     cmd = fncCmd(SQL, trn, mintKaisya)
                     cmd.Parameters.Add("DELDATE", OracleType.Number).Value = intDate
                     cmd.ExecuteNonQuery()
-                    SQL = sub分配タグ削除(trn)
+                    SQL = fnc分配タグ削除(trn)
                 End If
 
                 SQL = "SELECT COALESCE(MAX(GYO), 0) FROM HACYU" & C_WHERE_KEY
@@ -338,7 +338,7 @@ Namespace Global.clsHACY
         End Function
 
         '伝票の分配とタグを削除する (返り値は最後の SQL: ログ用)
-        Private Function sub分配タグ削除(ByVal trn As OracleTransaction) As String
+        Private Function fnc分配タグ削除(ByVal trn As OracleTransaction) As String
             Dim SQL As String = "DELETE FROM BUNPAI WHERE KAISYA = :KAISYA AND BFLAG = :BFLAG AND SDATE = :S_DATE AND DENP = :DENP AND TENPO = :TENPO"
             Dim cmd As OracleCommand = fncCmd(SQL, trn, mintKaisya)
             cmd.Parameters.Add("BFLAG", OracleType.Number).Value = C_BFLAG
