@@ -409,7 +409,7 @@ Partial Public Class frmSK0209
 
             '入力行が最終行の場合は一行追加する
             If intMRow + 1 = mrsMEISAI.MaxMRows Then
-                If mrsMEISAI.MaxMRows < 100 Then
+                If mrsMEISAI.MaxMRows < C_MAX_GYO Then
                     mrsMEISAI.RowHeaders(intMRow, 0, 0).Caption = (intMRow + 1).ToString
                     mrsMEISAI.MaxMRows += 1
                     mrsMEISAI.RowHeaders(mrsMEISAI.MaxMRows - 1, 0, 0).Caption = "*"

@@ -15,10 +15,10 @@ Partial Public Class frmSK0209
     Private mcnnMate As New OracleConnection
 
     'FKeyフラグ設定
-    Private mblnFkeyUse() As Boolean = New Boolean(24) {}
+    Private mblnFkeyUse() As Boolean = New Boolean(C_MAX_Fkey) {}
 
     'コントロールの配列定数(売上の入力キー用)
-    Private mctrlKey(11) As Control
+    Private mctrlKey(C_MAX_項目) As Control
 
     ''' <summary>
     ''' Holds the slip number issued for the next new slip. F3 and F6 put it back into txtDenp, and
@@ -184,7 +184,7 @@ Partial Public Class frmSK0209
 
         ' 99999 means no fixed store: the store fields stay editable. Any other value locks the
         ' store and starts input at the supplier.
-        If gintIni処理店舗 <> 99999 Then
+        If gintIni処理店舗 <> C_本部店舗 Then
             txtTenpo.Text = gintIni処理店舗.ToString
             txtTenpo.Enabled = False
             lblTenpoNM.Text = fncGetNM_MyTable(gdtb事業部, gintIni処理店舗)
@@ -207,7 +207,7 @@ Partial Public Class frmSK0209
         Dim intI As Integer
 
         ' Index 0 of mblnFkeyUse is never copied. Only 1 to 24 map to function keys.
-        For intI = 1 To 24
+        For intI = 1 To C_MAX_Fkey
             CntFP.mcntFPintF_FUNC(intI) = mblnFkeyUse(intI)
         Next
 
@@ -238,7 +238,7 @@ Partial Public Class frmSK0209
             With Me
                 If .pnlKey.Enabled = False Then .pnlKey.Enabled = True
                 '伝票キー項目
-                If gintIni処理店舗 = 99999 Then
+                If gintIni処理店舗 = C_本部店舗 Then
                     If .txtTenpo.Enabled = False Then .txtTenpo.Enabled = True
                     If .cboTenpo.Enabled = False Then .cboTenpo.Enabled = True
                 End If
@@ -253,25 +253,25 @@ Partial Public Class frmSK0209
 
             End With
 
-            mblnFkeyUse(1) = True
-            mblnFkeyUse(3) = True
-            mblnFkeyUse(6) = True
-            mblnFkeyUse(7) = True
-            mblnFkeyUse(8) = True
-            mblnFkeyUse(9) = False
+            mblnFkeyUse(F終了) = True
+            mblnFkeyUse(F中止) = True
+            mblnFkeyUse(F新規) = True
+            mblnFkeyUse(F変更) = True
+            mblnFkeyUse(F削除) = True
+            mblnFkeyUse(F印刷) = False
             ' F11 does nothing in new mode, so it is disabled there.
             If genmMode = 処理Mode.新規 Then
-                mblnFkeyUse(11) = False
+                mblnFkeyUse(F検索) = False
 
             Else
-                mblnFkeyUse(11) = True
+                mblnFkeyUse(F検索) = True
             End If
 
-            mblnFkeyUse(12) = False
-            mblnFkeyUse(13) = True
-            mblnFkeyUse(17) = True
+            mblnFkeyUse(F実行) = False
+            mblnFkeyUse(F担当) = True
+            mblnFkeyUse(F設定) = True
 
-            mblnFkeyUse(5) = False
+            mblnFkeyUse(Fフリー) = False
             subFkey_Function()
 
             '明細初期化
@@ -282,7 +282,7 @@ Partial Public Class frmSK0209
 
             ' ReDim discards all previous detail data. gudtMeisai gets slots 0 to 5 and glstMrsSub
             ' one empty list.
-            ReDim gudtMeisai(5)
+            ReDim gudtMeisai(C_SIZE_INIT)
             ReDim glstMrsSub(0)
             glstMrsSub(0) = New List(Of MrsSub)
             gintLastMGYO = 0
@@ -358,13 +358,13 @@ Partial Public Class frmSK0209
 
             Case True                            ' ローカル系   Key_Down
 
-                If (intI = 1 Or intI = 3 Or intI = 13) Then
+                If (intI = F終了 Or intI = F中止 Or intI = F担当) Then
                     '取消・終了時は抜けチェックを行わない
                     NnsTextBox.NnsTextBox.NnsExitCheckSh = False
                     mblnChk_Cancel = True
                 End If
 
-                If intI = 12 Then
+                If intI = F実行 Then
                     'Enterキー動き
                     mblnAction実行 = True
                 End If
@@ -378,10 +378,10 @@ Partial Public Class frmSK0209
     Private Sub CntFP_cntFkey_Down(ByVal e As Integer) Handles CntFP.cntFkey_Down
         Select Case e
 
-            Case 1                           ' 終了  Key_F1
+            Case F終了                          ' 終了  Key_F1
                 Me.Close()
 
-            Case 3                           ' 取消  Key_F3
+            Case F中止                          ' 取消  Key_F3
 
                 Call sub画面初期化(False)
                 CntFP.mcntFPstrMsg = ""
@@ -391,18 +391,18 @@ Partial Public Class frmSK0209
                 End If
                 subSetFocus_KeyControl()
 
-            Case 5                           ' 検索   Key_F5
+            Case Fフリー                         ' 検索   Key_F5
 
-            Case 6                           ' クリア Key_F6
+            Case F新規                          ' クリア Key_F6
                 txtDenp.Text = mintNewDenp.ToString
                 genmMode = 処理Mode.新規
 
                 Call sub処理区分画面設定(genmMode)
-                mblnFkeyUse(11) = False
+                mblnFkeyUse(F検索) = False
                 subFkey_Function()
                 subSetFocus_KeyControl()
 
-            Case 7                           ' 変更   Key_F7
+            Case F変更                          ' 変更   Key_F7
                 Dim frmW As frmPassW = Nothing
                 If gintIni伝票変更Pass > 0 Then
                     frmW = New frmPassW
@@ -416,12 +416,12 @@ Partial Public Class frmSK0209
                     genmMode = 処理Mode.変更
 
                     Call sub処理区分画面設定(genmMode)
-                    mblnFkeyUse(11) = True
+                    mblnFkeyUse(F検索) = True
                     subFkey_Function()
                     subSetFocus_KeyControl()
                 End If
 
-            Case 8                           ' 削除   Key_F8
+            Case F削除                          ' 削除   Key_F8
                 Dim frmSP As frmPassW = Nothing
                 If gintIni伝票削除Pass > 0 Then
                     frmSP = New frmPassW
@@ -434,12 +434,12 @@ Partial Public Class frmSK0209
                    frmSP.DialogResult = Windows.Forms.DialogResult.Yes Then
                     genmMode = 処理Mode.削除
                     Call sub処理区分画面設定(genmMode)
-                    mblnFkeyUse(11) = True
+                    mblnFkeyUse(F検索) = True
                     subFkey_Function()
                     subSetFocus_KeyControl()
                 End If
 
-            Case 11                           ' リスト Key_F11
+            Case F検索                          ' リスト Key_F11
 
                 If genmMode = 処理Mode.変更 Or _
                    genmMode = 処理Mode.削除 Then
@@ -451,7 +451,7 @@ Partial Public Class frmSK0209
                     End If
                 End If
 
-            Case 12                           '    決定
+            Case F実行                          '    決定
                 ' mblnDoubleAction is set at the start of fnc実行処理 and cleared only here, so a
                 ' second F12 arriving while a save is still running returns at once. Every early
                 ' return inside fnc実行処理 also comes back here and clears it.
@@ -477,7 +477,7 @@ Partial Public Class frmSK0209
                 End If
                 mblnDoubleAction = False
                 mblnAction実行 = False
-            Case 13                           '    キー初期化
+            Case F担当                          '    キー初期化
 
                 mblnChk_Cancel = False
 
@@ -485,7 +485,7 @@ Partial Public Class frmSK0209
 
                 CntFP.cntsubFP_Disp(1)
 
-            Case 17                           '    設定 Key_F17
+            Case F設定                          '    設定 Key_F17
                 Dim frmSetP As frmSK0209_設定
                 frmSetP = New frmSK0209_設定
 
@@ -613,30 +613,30 @@ Partial Public Class frmSK0209
 
         Select Case enmMode
             Case 処理Mode.新規
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
-                mblnFkeyUse(5) = False
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = False
-                mblnFkeyUse(11) = False
-                mblnFkeyUse(12) = True
-                mblnFkeyUse(13) = False
-                mblnFkeyUse(17) = False
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
+                mblnFkeyUse(Fフリー) = False
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = False
+                mblnFkeyUse(F検索) = False
+                mblnFkeyUse(F実行) = True
+                mblnFkeyUse(F担当) = False
+                mblnFkeyUse(F設定) = False
 
             Case 処理Mode.変更, 処理Mode.削除
-                mblnFkeyUse(1) = False
-                mblnFkeyUse(3) = True
-                mblnFkeyUse(5) = False
-                mblnFkeyUse(6) = False
-                mblnFkeyUse(7) = False
-                mblnFkeyUse(8) = False
-                mblnFkeyUse(9) = False
-                mblnFkeyUse(11) = False
-                mblnFkeyUse(12) = True
-                mblnFkeyUse(13) = False
-                mblnFkeyUse(17) = False
+                mblnFkeyUse(F終了) = False
+                mblnFkeyUse(F中止) = True
+                mblnFkeyUse(Fフリー) = False
+                mblnFkeyUse(F新規) = False
+                mblnFkeyUse(F変更) = False
+                mblnFkeyUse(F削除) = False
+                mblnFkeyUse(F印刷) = False
+                mblnFkeyUse(F検索) = False
+                mblnFkeyUse(F実行) = True
+                mblnFkeyUse(F担当) = False
+                mblnFkeyUse(F設定) = False
 
         End Select
 

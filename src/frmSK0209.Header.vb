@@ -32,7 +32,7 @@ Partial Public Class frmSK0209
         With CntFP
             .mcntFP_Init()                                                     '初期化
 
-            ' Only F1 and the Ctrl+F1/Ctrl+F5 keys start enabled. The others are defined here
+            ' Only F1 and the Shift+F1/Shift+F5 keys start enabled. The others are defined here
             ' but stay off.
             .mcntFPintF_FUNC(0) = True
             .mcntFPintF_FUNC(1) = True                                         'F 1
@@ -99,8 +99,8 @@ Partial Public Class frmSK0209
             .mcntFPcolFColor(17) = Color.Black
 
             ' The caller's array must have at least 25 elements. Entries 13 to 24 hold the
-            ' Ctrl-key panel, so 13 is Ctrl+F1 and 17 is Ctrl+F5.
-            For i = 1 To 24
+            ' Shift-key panel, so 13 is Shift+F1 and 17 is Shift+F5.
+            For i = 1 To C_MAX_Fkey
                 blnFkeyUse(i) = .mcntFPintF_FUNC(i)
             Next i
         End With
@@ -200,25 +200,25 @@ Partial Public Class frmSK0209
         gudt項目Data(1).strName = mXml画面定義.XmlMyPrinter                 ' 店内用プリンタ
 
         strData = Split(mXml画面定義.Xml区分, ",")                                  ' 区分
-        Call sub各項目定義変換処理(strData, 2)
+        Call sub各項目定義変換処理(strData, KeyCtrl.区分)
         strData = Split(mXml画面定義.Xml委託仕入, ",")                              '委託仕入
-        Call sub各項目定義変換処理(strData, 3)
+        Call sub各項目定義変換処理(strData, KeyCtrl.委託仕入)
         strData = Split(mXml画面定義.Xml伝票印刷, ",")                              '伝票印刷
-        Call sub各項目定義変換処理(strData, 4)
+        Call sub各項目定義変換処理(strData, KeyCtrl.伝票印刷)
         strData = Split(mXml画面定義.Xml店舗, ",")                                  ' 店舗
-        Call sub各項目定義変換処理(strData, 5)
+        Call sub各項目定義変換処理(strData, KeyCtrl.店舗)
         strData = Split(mXml画面定義.Xml仕入先, ",")                                ' 仕入先
-        Call sub各項目定義変換処理(strData, 6)
+        Call sub各項目定義変換処理(strData, KeyCtrl.仕入先)
         strData = Split(mXml画面定義.Xml担当者, ",")                                ' 担当者
-        Call sub各項目定義変換処理(strData, 7)
+        Call sub各項目定義変換処理(strData, KeyCtrl.担当者)
         strData = Split(mXml画面定義.Xml備考, ",")                                  ' 備考
-        Call sub各項目定義変換処理(strData, 8)
+        Call sub各項目定義変換処理(strData, KeyCtrl.備考)
         strData = Split(mXml画面定義.Xml処理日付, ",")                              ' 処理日付
-        Call sub各項目定義変換処理(strData, 9)
+        Call sub各項目定義変換処理(strData, KeyCtrl.処理日付)
         strData = Split(mXml画面定義.Xml納品日付, ",")                              ' 納品日付
-        Call sub各項目定義変換処理(strData, 10)
+        Call sub各項目定義変換処理(strData, KeyCtrl.納品日付)
         strData = Split(mXml画面定義.Xml伝票番号, ",")                              ' 伝票番号
-        Call sub各項目定義変換処理(strData, 11)
+        Call sub各項目定義変換処理(strData, KeyCtrl.伝票番号)
 
     End Sub
 
@@ -263,7 +263,7 @@ Partial Public Class frmSK0209
             ' When distribution is off in the settings, slot 10 is forced to level 0 here,
             ' after the XML load. This overrides the file and keeps the distribution button
             ' and its label hidden.
-            gudt項目Data(10).intLevel = 0
+            gudt項目Data(KeyCtrl.納品日付).intLevel = 0
         End If
 
         '----------------------------------------------------------------------
@@ -271,16 +271,16 @@ Partial Public Class frmSK0209
         '----------------------------------------------------------------------
         With Me
             '     項目ID                        Label                Control             Label(コメント)
-            Call subSet画面項目属性(2, .lbl区分, .cboKUBUN)                                                  ' 区分
-            Call subSet画面項目属性(3, Nothing, .chkItaku)                                                 ' 委託仕入
-            Call subSet画面項目属性(4, Nothing, .chkPrint)                                                  ' 伝票印刷
-            Call subSet画面項目属性(5, .lblTenpoCD, .txtTenpo, .lblTenpoNM)                                  ' 仕入事業部
-            Call subSet画面項目属性(6, .lblSiireCD, .txtSiire, .lblSiireNM)                                  ' 仕入先
-            Call subSet画面項目属性(7, .lblTantoCD, .txtTanto, .lblTantoNM)                                  ' 担当者
-            Call subSet画面項目属性(8, .lblBiko, .txtBiko)                                                  ' 備考
-            Call subSet画面項目属性(9, .lblSDate, .txtSDate)                                               ' 処理日
-            Call subSet画面項目属性(10, .lblDDate, .btn分配)                                                ' 納品日
-            Call subSet画面項目属性(11, .lblDenp, .txtDenp)                                                 ' 伝票№
+            Call subSet画面項目属性(KeyCtrl.区分, .lbl区分, .cboKUBUN)                                                  ' 区分
+            Call subSet画面項目属性(KeyCtrl.委託仕入, Nothing, .chkItaku)                                                 ' 委託仕入
+            Call subSet画面項目属性(KeyCtrl.伝票印刷, Nothing, .chkPrint)                                                  ' 伝票印刷
+            Call subSet画面項目属性(KeyCtrl.店舗, .lblTenpoCD, .txtTenpo, .lblTenpoNM)                                  ' 仕入事業部
+            Call subSet画面項目属性(KeyCtrl.仕入先, .lblSiireCD, .txtSiire, .lblSiireNM)                                  ' 仕入先
+            Call subSet画面項目属性(KeyCtrl.担当者, .lblTantoCD, .txtTanto, .lblTantoNM)                                  ' 担当者
+            Call subSet画面項目属性(KeyCtrl.備考, .lblBiko, .txtBiko)                                                  ' 備考
+            Call subSet画面項目属性(KeyCtrl.処理日付, .lblSDate, .txtSDate)                                               ' 処理日
+            Call subSet画面項目属性(KeyCtrl.納品日付, .lblDDate, .btn分配)                                                ' 納品日
+            Call subSet画面項目属性(KeyCtrl.伝票番号, .lblDenp, .txtDenp)                                                 ' 伝票№
 
         End With
 
@@ -322,7 +322,7 @@ Partial Public Class frmSK0209
 
             ' Slot 6 (supplier) also shows the tax-inclusive label, because that label depends
             ' on the supplier.
-            If intI = 6 Then
+            If intI = KeyCtrl.仕入先 Then
                 lblSOUGAKU.Visible = True
             End If
 
@@ -635,7 +635,7 @@ Partial Public Class frmSK0209
                     Case 5
                         ' 99999 in the settings means there is no default division, so the
                         ' code and name are left blank.
-                        If gintIni処理店舗 <> 99999 Then
+                        If gintIni処理店舗 <> C_本部店舗 Then
                             mctrlKey(intI).Text = gintIni処理店舗.ToString
                             lblTenpoNM.Text = fncGetNM_MyTable(gdtb事業部, gintIni処理店舗)
                         Else
@@ -710,7 +710,7 @@ Partial Public Class frmSK0209
         Next intI
 
         ' If no slot asks for focus, the supplier code gets it.
-        mctrlKey(6).Focus()
+        mctrlKey(KeyCtrl.仕入先).Focus()
         mblnChk_Cancel = False
 
 
@@ -765,20 +765,20 @@ Partial Public Class frmSK0209
         '----店舗の存在チェック--------------------------------------
         If "未登録" = fncGetNM_MyTable(gdtb事業部, CInt(txtTenpo.Text)) Then
             strMSG = "仕入事業部の登録がありません"
-            intI = 5
+            intI = KeyCtrl.店舗
         End If
 
         If strMSG = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbSIIRE, CInt(txtSiire.Text)) Then
                 strMSG = "ブランドの登録がありません"
-                intI = 6
+                intI = KeyCtrl.仕入先
             End If
         End If
 
         If strMSG = "" Then
             If "未登録" = fncGetNM_MyTable(gdtbTANTO, CInt(txtTanto.Text)) Then
                 strMSG = "担当者番号の登録がありません"
-                intI = 7
+                intI = KeyCtrl.担当者
             End If
         End If
 
@@ -791,7 +791,7 @@ Partial Public Class frmSK0209
         End If
 
         ' A slip number of 0 fails the check without any message.
-        If CInt(mctrlKey(11).Text.Trim) = 0 Then
+        If CInt(mctrlKey(KeyCtrl.伝票番号).Text.Trim) = 0 Then
             Return False
         End If
 

@@ -573,7 +573,7 @@ Partial Public Class frmSK0209
         ElseIf genmMode = 処理Mode.削除 Then
             CntFP.mcntFPstrMsg = " F12実行で、この伝票を削除します。"
             Call CntFP.cntsubFP_Disp(5)
-            CntFP.cntsubFP_Focus(12)
+            CntFP.cntsubFP_Focus(F実行)
 
         End If
 

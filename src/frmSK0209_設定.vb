@@ -1,17 +1,17 @@
 Public Class frmSK0209_設定
-    Private Fkey(24) As Boolean
+    Private Fkey(C_MAX_Fkey) As Boolean
     Private Const F終了 As Integer = 1
     Private Const F中止 As Integer = 3
     Private Const F実行 As Integer = 12
 
     ''' <summary>
-    ''' Arrays are sized F実行 - 1 = 11, giving indices 0 to 11. Only 2 to 11 are filled, so that each
+    ''' Arrays are sized C_MAX_項目 = 11, giving indices 0 to 11. Only 2 to 11 are filled, so that each
     ''' index equals its gudt項目Data index.
     ''' </summary>
-    Private mrbn(F実行 - 1) As System.Windows.Forms.RadioButton
-    Private mcboUse(F実行 - 1) As System.Windows.Forms.ComboBox
-    Private mcboInit(F実行 - 1) As System.Windows.Forms.ComboBox
-    Private mtxtValue(F実行 - 1) As System.Windows.Forms.TextBox
+    Private mrbn(C_MAX_項目) As System.Windows.Forms.RadioButton
+    Private mcboUse(C_MAX_項目) As System.Windows.Forms.ComboBox
+    Private mcboInit(C_MAX_項目) As System.Windows.Forms.ComboBox
+    Private mtxtValue(C_MAX_項目) As System.Windows.Forms.TextBox
 
 
 #Region "フォームロード"
@@ -73,15 +73,15 @@ Public Class frmSK0209_設定
         Me.FormBorderStyle = FormBorderStyle.FixedToolWindow
 
         With Me
-            .lbl区分.Text = Trim(gudt項目Data(2).strName)
-            .lbl委託.Text = Trim(gudt項目Data(3).strName)
-            .lbl印刷.Text = Trim(gudt項目Data(4).strName)
-            .lbl店舗.Text = Trim(gudt項目Data(5).strName)
-            .lbl仕入先.Text = Trim(gudt項目Data(6).strName)
-            .lbl担当者.Text = Trim(gudt項目Data(7).strName)
-            .lbl処理日付.Text = Trim(gudt項目Data(9).strName)
-            .lbl納品日付.Text = Trim(gudt項目Data(10).strName)
-            .lbl伝票番号.Text = Trim(gudt項目Data(11).strName)
+            .lbl区分.Text = Trim(gudt項目Data(KeyCtrl.区分).strName)
+            .lbl委託.Text = Trim(gudt項目Data(KeyCtrl.委託仕入).strName)
+            .lbl印刷.Text = Trim(gudt項目Data(KeyCtrl.伝票印刷).strName)
+            .lbl店舗.Text = Trim(gudt項目Data(KeyCtrl.店舗).strName)
+            .lbl仕入先.Text = Trim(gudt項目Data(KeyCtrl.仕入先).strName)
+            .lbl担当者.Text = Trim(gudt項目Data(KeyCtrl.担当者).strName)
+            .lbl処理日付.Text = Trim(gudt項目Data(KeyCtrl.処理日付).strName)
+            .lbl納品日付.Text = Trim(gudt項目Data(KeyCtrl.納品日付).strName)
+            .lbl伝票番号.Text = Trim(gudt項目Data(KeyCtrl.伝票番号).strName)
         End With
 
         '----- Load設定 -----
@@ -137,7 +137,7 @@ Public Class frmSK0209_設定
         CntFP.mcntFPcolFColor(F実行) = System.Drawing.Color.DarkGreen
 
         '   F key状態の保存
-        For intCnt = 1 To 24
+        For intCnt = 1 To C_MAX_Fkey
             Fkey(intCnt) = CntFP.mcntFPintF_FUNC(intCnt)
         Next
 

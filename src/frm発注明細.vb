@@ -34,7 +34,7 @@ Public Class frm発注明細
             .AlternateMRowColor = True              'マルチローの色付けをするかどうかを設定
             .MRowColorPattern = fColors             'マルチローの交互の色を設定
             .KeepHighlighted = False                '非アクティブカレントセルをハイライト表示にしない（False：なし、True：点線で囲われる）
-            .ColumnHeaders.AllowResize = 0          '列見出し行(ColumnHeader)の行の高さを変更可能にするには「True」
+            .ColumnHeaders.AllowResize = GrapeCity.Win.ElTabelle.DirectionMode.None '列見出し行(ColumnHeader)の行の高さを変更可能にするには「True」
             .EditType = GrapeCity.Win.ElTabelle.EditType.Text    'セルの入力方式を指定(ExitOnArrows=Trueを設定されている場合は「EditType=True」にする)
             .HighlightEditText = True               'Cell入力の際に入力内容を反転表示するか（入力文字色が真っ白にならない様にする）
             .ExitOnArrows = True                    'セル編集中の場合に、矢印キーでセルの移動を行って、カーソルを禁止しないようにする
