@@ -297,22 +297,20 @@ Public Class frm発注明細
     ''' </summary>
     Private Sub subSet_DefaultTenpo(ByVal intMRow As Integer)
 
-        Dim strTMP1 As String = ""
-        Dim strTMP2 As String = ""
+        Dim strTenpoKOSU As String = ""
         Dim intI As Integer
         Dim strAry() As String
 
         '選択されている店舗をセット
-        strTMP1 = mrsSubMEISAI(intMRow, "TenpoCD").Text
-        strAry = strTMP1.Split("/"c)
+        strAry = mrsSubMEISAI(intMRow, "TenpoCD").Text.Split("/"c)
 
         For intI = 0 To strAry.Length - 2
-            strTMP2 &= "0/"
+            strTenpoKOSU &= "0/"
         Next
 
         mrsSubMEISAI(intMRow + 1, "TenpoCD").Text = mrsSubMEISAI(intMRow, "TenpoCD").Text
         mrsSubMEISAI(intMRow + 1, "TenpoNM").Text = mrsSubMEISAI(intMRow, "TenpoNM").Text
-        mrsSubMEISAI(intMRow + 1, "TenpoKOSU").Text = strTMP2
+        mrsSubMEISAI(intMRow + 1, "TenpoKOSU").Text = strTenpoKOSU
 
     End Sub
     ''' <summary>
@@ -525,7 +523,6 @@ Public Class frm発注明細
     ''' </summary>
     Private Sub subShow_frm分配店舗(ByVal intMRow As Integer)
         Dim col As Color
-        Dim fm As frm分配店舗
 
         col = mrsSubMEISAI.MRows(intMRow).BackColor      '色の取り出し
 
@@ -535,8 +532,7 @@ Public Class frm発注明細
         End If
         mrsSubMEISAI.MRows(intMRow).BackColor = gcol選択行
 
-        fm = frm分配店舗
-        With fm
+        With frm分配店舗
             .mstrCD = mrsSubMEISAI(intMRow, "TenpoCD").Text
             .mstrNM = mrsSubMEISAI(intMRow, "TenpoNM").Text
             .mstrKOSU = mrsSubMEISAI(intMRow, "TenpoKOSU").Text
@@ -769,8 +765,6 @@ Public Class frm発注明細
     ''' </summary>
     Private Sub subSet_ListDat(ByRef lstMrsSub As List(Of MrsSub))
         Dim i As Integer
-        Dim strDat As String = ""
-        Dim intGETSU As Integer = 10        '帳票区分が月
 
         With lstMrsSub
             .Clear()                '初期化
